@@ -276,7 +276,7 @@ Public Class series
 
         dScmd = New SQLiteCommand
         'Εύρεση επόμενης νέας σειράς
-        sqlst = "select max(srid) + 1 as smax from series "
+        sqlst = "select ifnull(max(srid), 0) + 1 as smax from series "
         dScmd.Connection = conn
         dScmd.CommandText = sqlst
         dbdr1 = dScmd.ExecuteReader()
