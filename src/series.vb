@@ -27,6 +27,7 @@ Public Class series
             lstDesigns.Items.Add(dbdr.Item(1))
             lstDesignsInd.Items.Add(dbdr.Item(0))
         End While
+        dbdr.Close()
         dbCmd.Dispose()
     End Sub
 
@@ -48,6 +49,7 @@ Public Class series
             lstSeriesInd.Items.Add(dbdr.Item("srid"))
             lstSeries.Items.Add(dbdr.Item("srdescr"))
         End While
+        dbdr.Close()
         dbCmd.Dispose()
     End Sub
 
@@ -79,6 +81,7 @@ Public Class series
                     End If
                 Next
             End While
+            dbdr.Close()
 
             dbCmd.Dispose()
 
@@ -139,6 +142,8 @@ Public Class series
     Private Sub lstSeries_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstSeries.SelectedIndexChanged
         Dim srid As Long
 
+        ' Clearing the list fires this with no selection.
+        If lstSeries.SelectedIndex = -1 Then Exit Sub
         srid = lstSeriesInd.Items.Item(lstSeries.SelectedIndex)
         Call loadSeriesData(srid)
         Call loadSeriesDesigns(srid)
@@ -149,8 +154,9 @@ Public Class series
         Dim idx As Integer
         Dim srcform As seriesData = New seriesData
 
-        ' Without a selected series there is no srid to pass to the dialog.
-        If lstSeries.SelectedIndex = -1 Then Exit Sub
+        ' Without a selected series there is no srid to pass to the dialog, and without a row no
+        ' combination.
+        If lstSeries.SelectedIndex = -1 Or DataGridView1.CurrentRow Is Nothing Then Exit Sub
 
         Dim srid As Long = lstSeriesInd.Items.Item(lstSeries.SelectedIndex)
 
@@ -165,6 +171,7 @@ Public Class series
             srcform.conn = conn
             srcform.ShowDialog()
         End With
+        srcform.Dispose()
         ' Reload so the grid shows the values saved in the dialog.
         Call loadSeriesData(srid)
     End Sub
@@ -267,6 +274,7 @@ Public Class series
         If dbdr.Read Then
             srid = dbdr.Item("srid")
         End If
+        dbdr.Close()
         dScmd1.Dispose()
         ' Srid stays 0 when no series has this name.
         If srid <> 0 Then

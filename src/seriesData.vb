@@ -36,8 +36,8 @@ Public Class seriesData
             MsgBox("   Δεν έχουν συμπληρωθεί όλα τα στοιχεία!   ", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
+        Dim comm As SQLiteCommand = Nothing
         Try
-            Dim comm As SQLiteCommand
             ' Commas become dots so "1,4" parses as 1.4 under the invariant culture. Text with
             ' both separators, such as "1.234,5", fails to parse.
             Dim uf As String = txtUF.Text.Replace(",", ".")
@@ -60,6 +60,7 @@ Public Class seriesData
             Me.Close()
 
         Catch ex As Exception
+            If comm IsNot Nothing Then comm.Dispose()
             MsgBox(ex.Message)
         End Try
     End Sub

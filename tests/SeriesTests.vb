@@ -107,8 +107,9 @@ Public Class SeriesTests
         Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function
 
+    ''' <summary>Double-clicks the grid on this row, or on no row when it is -1.</summary>
     Private Sub DoubleClickRow(ByVal row As Integer)
-        form.DataGridView1.CurrentCell = form.DataGridView1.Item(2, row)
+        If row >= 0 Then form.DataGridView1.CurrentCell = form.DataGridView1.Item(2, row)
         GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.DataGridView1, {EventArgs.Empty})
     End Sub
 
@@ -137,6 +138,8 @@ Public Class SeriesTests
 
         Assert.Equal("C1|0|0;C2|1.4|0.07", Grid())
         Assert.Equal({0, 2}, form.lstDesigns.SelectedIndices.Cast(Of Integer))
+        ' Reloading the list clears the selection, which must not fail.
+        form.lstSeries.SelectedIndex = -1
     End Sub
 
     <Fact>
@@ -229,6 +232,9 @@ Public Class SeriesTests
         form.lstSeries.SelectedIndex = 0
         Answer(Press("ΑΠΟΘΗΚΕΥΣΗ", "", "0.07"), Press("OK"), Press("ΑΠΟΘΗΚΕΥΣΗ", "1.4", "abc"), Press("OK"), Press("ΕΠΙΣΤΡΟΦΗ"))
         DoubleClickRow(0)
+        Exec("delete from combinations")
+        form.loadSeriesData(1)
+        DoubleClickRow(-1)
 
         Assert.Equal(5, answered)
         Assert.Equal("0", Query("select count(*) from series_data"))
