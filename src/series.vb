@@ -1,5 +1,3 @@
-Imports System.Data.SQLite
-
 ''' <summary>
 ''' Dialog for series: the hidden lists lstSeriesInd and lstDesignsInd hold the ids for the visible
 ''' lists at the same index, so both lists of each pair must always be cleared and filled together.

@@ -1,5 +1,3 @@
-Imports System.Data.SQLite
-
 Namespace My
 
     Partial Friend Class MyApplication
