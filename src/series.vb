@@ -110,7 +110,6 @@ Public Class series
 
         sqlst &= ") "
         sqlst &= "group by cbid, cbdescr order by cbid "
-        sqlst &= ""
 
         dAdapter = New SQLiteDataAdapter(sqlst, conn)
         dSet = New DataSet

@@ -6,7 +6,7 @@ Imports System.Globalization
 ''' </summary>
 Public Class seriesData
     Public conn As SQLiteConnection
-    Public srid As Long     'series_record.rowid
+    Public srid As Long     'series.srid
     Public rid As Long      'series_data.rowid
     Public cbid As Long
     Public ufData As Double
